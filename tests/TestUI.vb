@@ -7,6 +7,14 @@ Public Module TestUI
         Next
     End Sub
 
+    'キーを押す: 画面のコマンドキー処理 (ProcessCmdKey) へ、使わなければコントロールの KeyDown へ渡す
+    Public Sub subKey(ByVal ctlTarget As Control, ByVal keyData As Keys)
+        Dim objMsg As New Message
+        Dim objFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        If CBool(GetType(Control).GetMethod("ProcessCmdKey", objFlags).Invoke(ctlTarget, {objMsg, keyData})) Then Exit Sub
+        GetType(Control).GetMethod("OnKeyDown", objFlags).Invoke(ctlTarget, {New KeyEventArgs(keyData)})
+    End Sub
+
     'MsgBox の本文 (Mono の MessageBoxForm の内部の値)
     Public Function FncMsgText(ByVal frmDialog As Form) As String
         Dim objField = frmDialog.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
