@@ -44,12 +44,12 @@ Partial Public Class mFrmSK_DENP_GET
         ' With an empty table L is -1, so the loop body never runs and the grid is left with no
         ' rows. With 3 rows, L is 2 and the progress position runs 0, 1, 2.
         L = mdtbData.Rows.Count - 1
-        mcntFPintPbar(0) = L
-        mcntFPintPbar(1) = 0
+        CntFP.mcntFPintPbar(0) = L
+        CntFP.mcntFPintPbar(1) = 0
 
         For iRow = 0 To L
-            mcntFPintPbar(1) = iRow
-            Call cntsubFP_Disp(6)
+            CntFP.mcntFPintPbar(1) = iRow
+            Call CntFP.cntsubFP_Disp(6)
 
             mdrRow = mdtbData.Rows(iRow)
 
@@ -78,16 +78,16 @@ Partial Public Class mFrmSK_DENP_GET
             If gintInMode = 1 Then mrsDENP(iRow, "btnSELECT").Editor = setei_btn
         Next
 
-        mcntFPstrMsg = ""
-        Call cntsubFP_Disp(5)
+        CntFP.mcntFPstrMsg = ""
+        Call CntFP.cntsubFP_Disp(5)
 
         mrsDENP.AllowUserToAddMRows = False
 
         mrsDENP.Visible = True
 
         mrsDENP.Focus()
-        mcntFPintPbar(0) = 0
-        Call cntsubFP_Disp(6)
+        CntFP.mcntFPintPbar(0) = 0
+        Call CntFP.cntsubFP_Disp(6)
 
 
     End Sub
@@ -308,8 +308,8 @@ Partial Public Class mFrmSK_DENP_GET
     Private Sub subTENPO_T_In()
         Dim intTENPO As Integer
 
-        mcntFPstrMsg = ""
-        Call cntsubFP_Disp(5)
+        CntFP.mcntFPstrMsg = ""
+        Call CntFP.cntsubFP_Disp(5)
 
         ' A blank to-end becomes the upper bound 99999, while a blank from-end becomes 0, so
         ' leaving both blank covers every store.
@@ -331,8 +331,8 @@ Partial Public Class mFrmSK_DENP_GET
         With gobjCommDB
             If CInt(txtTenpo_F.Text) > CInt(txtTenpo_T.Text) Then
                 .FncGET_MSG(0, 16)
-                mcntFPstrMsg = Me.lblTENPO.Text & "の" & .mstrMsg_2
-                Call cntsubFP_Disp(5)
+                CntFP.mcntFPstrMsg = Me.lblTENPO.Text & "の" & .mstrMsg_2
+                Call CntFP.cntsubFP_Disp(5)
                 txtTenpo_T.Focus()
             End If
         End With
@@ -420,8 +420,8 @@ Partial Public Class mFrmSK_DENP_GET
         'テキストの小＞大をチェック
         If CInt(txtTenpo_F.Text) > CInt(txtTenpo_T.Text) Then
             gobjCommDB.FncGET_MSG(0, 16)
-            mcntFPstrMsg = Me.lblTENPO.Text & "の" & gobjCommDB.mstrMsg_2
-            Call cntsubFP_Disp(5)
+            CntFP.mcntFPstrMsg = Me.lblTENPO.Text & "の" & gobjCommDB.mstrMsg_2
+            Call CntFP.cntsubFP_Disp(5)
             txtTenpo_T.Focus()
         Else
             ' Focus moves on only when the range is in order. Otherwise it stays on the to-field.
@@ -516,8 +516,8 @@ Partial Public Class mFrmSK_DENP_GET
     Private Sub subTANTO_T_In()
         Dim lngTANTO As Long
 
-        mcntFPstrMsg = ""
-        Call cntsubFP_Disp(5)
+        CntFP.mcntFPstrMsg = ""
+        Call CntFP.cntsubFP_Disp(5)
 
         If txtTANTO_T.Text = CStr(Nothing) Then
             'ヌルの場合は変数に最大値をセット
@@ -535,8 +535,8 @@ Partial Public Class mFrmSK_DENP_GET
         'テキストの小＞大をチェック
         If CLng(txtTANTO_F.Text) > CLng(txtTANTO_T.Text) Then
             gobjCommDB.FncGET_MSG(0, 16)
-            mcntFPstrMsg = Me.lblTANTO.Text & "の" & gobjCommDB.mstrMsg_2
-            Call cntsubFP_Disp(5)
+            CntFP.mcntFPstrMsg = Me.lblTANTO.Text & "の" & gobjCommDB.mstrMsg_2
+            Call CntFP.cntsubFP_Disp(5)
             txtTANTO_T.Focus()
         End If
 
@@ -615,8 +615,8 @@ Partial Public Class mFrmSK_DENP_GET
         '大小チェック
         If CLng(txtTANTO_F.Text) > CLng(txtTANTO_T.Text) Then
             gobjCommDB.FncGET_MSG(0, 16)
-            mcntFPstrMsg = Me.lblTANTO.Text & "の" & gobjCommDB.mstrMsg_2
-            Call cntsubFP_Disp(5)
+            CntFP.mcntFPstrMsg = Me.lblTANTO.Text & "の" & gobjCommDB.mstrMsg_2
+            Call CntFP.cntsubFP_Disp(5)
             txtTANTO_T.Focus()
         Else
             txtDENP_F.Focus()

@@ -280,6 +280,7 @@ Partial Public Class mFrmSK_DENP_GET
 
             Call subHEAD_項目_Set()
             Call subHEAD_Disp_Main()
+            Call FncHead_Disp_禁止日付()
 
             Call gobjCommDB.FncGET_MSG(37, 0)
             CntFP.mcntFPstrMsg = gobjCommDB.mstrMsg_1

@@ -272,7 +272,7 @@ Partial Public Class mFrmSK_DENP_GET
                         cnt = -1
                         ' cnt starts at -1, so the first row with MAIN = 9 gets index 0. That
                         ' matches the order in which subCond1_SName9_FT_Set filled the combo.
-                        For counter = 1 To COL_Max1
+                        For counter = 0 To COL_Max1
                             drw = gdtbSNAME.Rows(counter)
 
                             If CInt(drw.Item("MAIN")) = 9 Then
@@ -290,7 +290,7 @@ Partial Public Class mFrmSK_DENP_GET
                     Case 12
                         selectIdx = cboCond1_F.SelectedIndex
                         cnt = -1
-                        For counter = 1 To COL_Max1
+                        For counter = 0 To COL_Max1
                             drw = gdtbSNAME.Rows(counter)
 
                             If CInt(drw.Item("MAIN")) = 10 Then
@@ -370,7 +370,7 @@ Partial Public Class mFrmSK_DENP_GET
                     Case 11
                         selectIdx = cboCond1_T.SelectedIndex
                         cnt = -1
-                        For counter = 1 To COL_Max1
+                        For counter = 0 To COL_Max1
                             drw = gdtbSNAME.Rows(counter)
 
                             If CInt(drw.Item("MAIN")) = 9 Then
@@ -386,7 +386,7 @@ Partial Public Class mFrmSK_DENP_GET
                     Case 12
                         selectIdx = cboCond1_T.SelectedIndex
                         cnt = -1
-                        For counter = 1 To COL_Max1
+                        For counter = 0 To COL_Max1
                             drw = gdtbSNAME.Rows(counter)
 
                             If CInt(drw.Item("MAIN")) = 10 Then

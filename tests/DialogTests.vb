@@ -2,18 +2,7 @@ Imports NUnit.Framework
 
 <TestFixture>
 Public Class DialogTests
-
-    Private mobjCommDB As clsCommDB.mclsCommDB
-
-    <SetUp>
-    Public Sub subSetUp()
-        mobjCommDB = FncCommDB()
-    End Sub
-
-    <TearDown>
-    Public Sub subTearDown()
-        mobjCommDB.mcnnMate.Close()
-    End Sub
+    Inherits DbTest
 
     Private Function FncPicker(ByVal intMaster As Integer) As frmMASTER_GET.mfrmMASTER_GET
         Return New frmMASTER_GET.mfrmMASTER_GET With {.mobjCmn = mobjCommDB, .mcnnMate = mobjCommDB.mcnnMate, _

@@ -2,18 +2,7 @@ Imports NUnit.Framework
 
 <TestFixture>
 Public Class MasterTests
-
-    Private mobjCommDB As clsCommDB.mclsCommDB
-
-    <SetUp>
-    Public Sub subSetUp()
-        mobjCommDB = FncCommDB()
-    End Sub
-
-    <TearDown>
-    Public Sub subTearDown()
-        mobjCommDB.mcnnMate.Close()
-    End Sub
+    Inherits DbTest
 
     Private Function FncIndex(ByVal objMaster As Object, ByVal strKeyType As String) As DataTable
         Dim dtb As New DataTable

@@ -27,3 +27,20 @@ Public Module TestDb
     End Function
 
 End Module
+
+'データベースを開いた共通クラスを持つテスト
+Public MustInherit Class DbTest
+
+    Protected mobjCommDB As clsCommDB.mclsCommDB
+
+    <NUnit.Framework.SetUp>
+    Public Sub subOpen()
+        mobjCommDB = FncCommDB()
+    End Sub
+
+    <NUnit.Framework.TearDown>
+    Public Sub subClose()
+        mobjCommDB.mcnnMate.Close()
+    End Sub
+
+End Class

@@ -7,12 +7,16 @@ Public Module TestUI
         Next
     End Sub
 
+    'コントロールの保護されたメソッド (OnKeyDown, OnSelectionChangeCommitted など) を呼び、ユーザー操作の代わりとする
+    Public Function FncOn(ByVal ctlTarget As Control, ByVal strMethod As String, ByVal ParamArray objArgs() As Object) As Object
+        Return ctlTarget.GetType().GetMethod(strMethod, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+                        .Invoke(ctlTarget, objArgs)
+    End Function
+
     'キーを押す: 画面のコマンドキー処理 (ProcessCmdKey) へ、使わなければコントロールの KeyDown へ渡す
     Public Sub subKey(ByVal ctlTarget As Control, ByVal keyData As Keys)
-        Dim objMsg As New Message
-        Dim objFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-        If CBool(GetType(Control).GetMethod("ProcessCmdKey", objFlags).Invoke(ctlTarget, {objMsg, keyData})) Then Exit Sub
-        GetType(Control).GetMethod("OnKeyDown", objFlags).Invoke(ctlTarget, {New KeyEventArgs(keyData)})
+        If CBool(FncOn(ctlTarget, "ProcessCmdKey", New Message, keyData)) Then Exit Sub
+        FncOn(ctlTarget, "OnKeyDown", New KeyEventArgs(keyData))
     End Sub
 
     'MsgBox の本文 (Mono の MessageBoxForm の内部の値)
