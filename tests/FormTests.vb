@@ -354,4 +354,18 @@ Public Class FormTests
         Assert.That(FncCell(0, "SUBNM"), [Is].EqualTo("鈴木"))
     End Sub
 
+    <Test>
+    Public Sub 二千件以上は表示の前に尋ねる()
+        subExec(("INSERT INTO URTZT (KAISYA, S_DATE, TENPO, KUBN, DENP, DDATE) " & _
+                 "SELECT 1, {T}, 10, 1, N, {T} FROM generate_series(1, 2000) AS N").Replace("{T}", CStr(mintToday)))
+        subOpen(1)
+        For Each strAnswer As String In {"No", "Yes"}
+            Dim lstMsg As List(Of String) = FncDialogs(Sub() mfrm.CntFP.cntFkey_Down_Chk(11), _
+                Sub(frmOpen) frmOpen.Controls.OfType(Of Button)().First(Function(btn) btn.Text.Contains(strAnswer)).PerformClick())
+            Assert.That(lstMsg.Single(), Does.StartWith("抽出データが多すぎます。").And.Contains("0002000"))
+            Assert.That(mfrm.mrsDENP.MaxMRows, [Is].EqualTo(If(strAnswer = "No", 0, 2000)))
+            Assert.That(mfrm.mrsDENP.Visible, [Is].EqualTo(strAnswer = "Yes"))
+        Next
+    End Sub
+
 End Class
