@@ -94,8 +94,9 @@ Public Class MultiRowSheet
                 Rows.Clear()
                 Exit Property
             End If
+            Dim intOld As Integer = RowCount
             RowCount = value * mintRows
-            For intRow As Integer = 0 To RowCount - 1
+            For intRow As Integer = intOld To RowCount - 1
                 Rows(intRow).DefaultCellStyle.BackColor = _
                     If(AlternateMRowColor, MRowColorPattern((intRow \ mintRows) Mod MRowColorPattern.Length), MRowColorPattern(0))
             Next
