@@ -161,7 +161,7 @@ Partial Class mFrmSK_DENP_GET
         Me.txtHinban.Nnsﾏｲﾅｽ = False
         Me.txtHinban.Size = New System.Drawing.Size(170, 20)
         Me.txtHinban.TabIndex = 16
-        Me.txtHinban.Tag = "2"
+        Me.txtHinban.Tag = "7"
         '
         'lblHinban
         '

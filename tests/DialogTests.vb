@@ -63,7 +63,7 @@ Public Class DialogTests
     End Sub
 
     '明細画面を開き、表示した明細の表を返す
-    Private Function FncDetail(ByVal frmDetail As FrmSK_DENP_DISP.mFrmSK_DENP_DISP) As DataTable
+    Private Function FncDetail(ByVal frmDetail As FrmSK_DENP_DISP.mFrmSK_DENP_DISP, Optional ByRef strHead As String = "") As DataTable
         Dim dtbLine As DataTable = Nothing
         Dim dtbTenpo As New DataTable
         dtbTenpo.PrimaryKey = {dtbTenpo.Columns.Add("CD", GetType(Integer))}
@@ -84,6 +84,7 @@ Public Class DialogTests
                        subKey(frmOpen, Keys.F1)
                    End Sub)
         Assert.That(lstHead(0), Does.Contain("本店"))
+        strHead = lstHead(0)
         Return dtbLine
     End Function
 
@@ -104,8 +105,11 @@ Public Class DialogTests
     Public Sub 移動伝票の明細だけを表示する()
         subExec("DELETE FROM IDOTZ", "INSERT INTO IDOTZ (KAISYA, S_DATE, TENPO, SEQ, GYO, KUBN, DENP, HINBAN, KOSU) VALUES " & _
                 "(1, 20261201, 3, 5, 1, 1, 50, 'X', 4), (1, 20261201, 3, 6, 1, 1, 51, 'Y', 8), (1, 20261201, 3, 5, 1, 3, 52, 'Z', 1)")
+        Dim strHead As String = ""
         Dim dtbLine As DataTable = FncDetail(New FrmSK_DENP_DISP.mFrmSK_DENP_DISP With { _
-            .gintInDenpNo = 38, .gintInSdate = 20261201, .gintInTenpo = 3, .gintInSEQ = 5, .gintInKubn = 1})
+            .gintInDenpNo = 38, .gintInSdate = 20261201, .gintInTenpo = 3, .gintInSEQ = 5, .gintInKubn = 1}, strHead)
+
+        Assert.That(strHead, Does.Contain("連番 5").And.Not.Contain("伝票番号"))
 
         Assert.That(dtbLine.Rows.Count, [Is].EqualTo(1))
         Assert.That(dtbLine.Rows(0)("品番"), [Is].EqualTo("X"))

@@ -245,6 +245,17 @@ Public Class FormTests
     End Sub
 
     <Test>
+    Public Sub ホームで品番に商品が入り_店舗は変わらない()
+        subOpen(1)
+        Dim strTenpo As String = mfrm.txtTenpo_T.Text
+        mfrm.txtHinban.Focus()
+        subEvents()
+        FncDialogs(Sub() subKey(mfrm, Keys.Home), Sub(frmOpen) subKey(frmOpen, Keys.Enter))
+        Assert.That(mfrm.txtHinban.Text, [Is].EqualTo("H1"))
+        Assert.That(mfrm.txtTenpo_T.Text, [Is].EqualTo(strTenpo))
+    End Sub
+
+    <Test>
     Public Sub ホームでカレンダーから日付が入る()
         subOpen(2)
         mfrm.txtSDate_F.Focus()

@@ -1,5 +1,6 @@
 '呼出し例: 伝票入力画面の役をして、伝票検索をモード 1 で開き、選ばれた伝票のキーを表示する
-'使い方: SlipCaller.exe 伝票No [541]   (例: SlipCaller.exe 35)
+'使い方: SlipCaller.exe 伝票No [541 | 区分]   (例: SlipCaller.exe 35 541、SlipCaller.exe 38 1)
+'        35 の 2 つ目は副モード 541、38 の 2 つ目は移動の区分 (1:出庫 3:部門 11:振替－ 12:振替＋)
 Module modSlipCaller
 
     Sub Main(ByVal astrArgs() As String)
@@ -14,7 +15,22 @@ Module modSlipCaller
         With frmDENP
             .gintInMode = 1
             .gintInDenpNo = CInt(astrArgs(0))
-            If astrArgs.Length > 1 Then .gintInMode_Sub = CInt(astrArgs(1))
+            If astrArgs.Length > 1 AndAlso .gintInDenpNo = 38 Then
+                .gintIn区分 = CInt(astrArgs(1))
+            ElseIf astrArgs.Length > 1 Then
+                .gintInMode_Sub = CInt(astrArgs(1))
+            End If
+            If .gintInMode_Sub = 541 Then
+                '-- 副モード 541 は範囲をすべて呼出し元から受け取る: 処理日付はサーバー日付の 1 か月前から当日、ほかは全範囲
+                objCommDB.pfcGetSysdate()
+                .gintInS_DATE_F = CInt(Format(CDate(Format(objCommDB.mintSYSDATE, "0000/00/00")).AddMonths(-1), "yyyyMMdd"))
+                .gintInS_DATE_T = objCommDB.mintSYSDATE
+                .gintInTENPO_F = 0 : .gintInTENPO_T = 99999
+                .glngInKYAKU_F = 0 : .glngInKYAKU_T = 9999999999999
+                .glngInTANTO_F = 0 : .glngInTANTO_T = 9999999999999
+                .gintInDENP_F = 0 : .gintInDENP_T = 99999999
+                .gintInREGNO_F = 0 : .gintInREGNO_T = 9999
+            End If
             .gobjCommDB = objCommDB
             .mcnnMate = objCommDB.mcnnMate
 

@@ -72,8 +72,12 @@ Public Class mFrmSK_DENP_DISP
                 objValues = {gintInKaisya, gintInSdate, gintInTenpo, gintInSEQ, gintInDenp}
         End Select
 
-        lblHead.Text = "処理日付 " & Format(gintInSdate, "0000/00/00") & "   店舗 " & gintInTenpo & " " & FncName(gdtbTENPO, gintInTenpo) & _
-                       "   伝票番号 " & gintInDenp
+        lblHead.Text = "処理日付 " & Format(gintInSdate, "0000/00/00") & "   店舗 " & gintInTenpo & " " & FncName(gdtbTENPO, gintInTenpo)
+        If gintInDenpNo = 38 Then       '移動は伝票番号でなく連番で渡される
+            lblHead.Text &= "   連番 " & gintInSEQ
+        Else
+            lblHead.Text &= "   伝票番号 " & gintInDenp
+        End If
         If gintInDenpNo = 33 OrElse gintInDenpNo = 36 Then
             lblHead.Text &= vbCrLf & "仕入先 " & gintInSiire & " " & FncName(gdtbSIIRE, gintInSiire)
         End If
