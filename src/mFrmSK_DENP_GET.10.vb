@@ -64,7 +64,7 @@ Partial Public Class mFrmSK_DENP_GET
             mrsDENP(iRow, "TANTONM").Value = FncTANTO_Get(CLng(mdrRow("TANTO")))
             mrsDENP(iRow, "DENP").Value = Format(CInt(mdrRow("DENP")), "#######0")
             mrsDENP(iRow, "DDATE").Value = ""
-            mrsDENP(iRow, "SUB").Value = Format(CInt(mdrRow("KMF")), "############0")
+            mrsDENP(iRow, "SUB").Value = Format(CLng(mdrRow("KMF")), "############0")
 
             mrsDENP(iRow, "SUBNM").Value = FncKMF_Get(CLng(mdrRow("KMF")))
             ' Amount shown with thousands separators, so 1234567 becomes "1,234,567". CInt throws
@@ -262,7 +262,7 @@ Partial Public Class mFrmSK_DENP_GET
         ' mblnFromTo is set only by KeyDown on Return or Tab when str店舗(8) is "1". A from-value of
         ' 0 never overwrites the to-end. The flag is cleared on every exit.
         If mblnFromTo = True Then
-            If CInt(txtTenpo_F.Text) <> 0 Then
+            If Val(txtTenpo_F.Text) <> 0 Then
                 txtTenpo_T.Text = txtTenpo_F.Text
                 lblTENPO_T_Nm.Text = lblTENPO_F_Nm.Text
             End If
@@ -472,8 +472,7 @@ Partial Public Class mFrmSK_DENP_GET
         End If
 
         If mblnFromTo = True Then
-            ' CInt is used on a Long code here, so codes above 2147483647 throw.
-            If CInt(txtTANTO_F.Text) <> 0 Then
+            If Val(txtTANTO_F.Text) <> 0 Then
                 txtTANTO_T.Text = txtTANTO_F.Text
                 lblTANTO_T_Nm.Text = lblTANTO_F_Nm.Text
             End If
@@ -587,7 +586,7 @@ Partial Public Class mFrmSK_DENP_GET
 
         drwPUB = gdtbTANTO.Rows(cboTanto_F.SelectedIndex)
         cboTanto_F.Width = 20
-        txtTANTO_F.Text = Format$(CInt(drwPUB("CD")), "#############0")
+        txtTANTO_F.Text = Format$(CLng(drwPUB("CD")), "#############0")
         lblTANTO_F_Nm.Text = CStr(drwPUB("NM"))
         txtTANTO_T.Focus()
 
@@ -609,7 +608,7 @@ Partial Public Class mFrmSK_DENP_GET
 
         drwPUB = gdtbTANTO.Rows(cboTanto_T.SelectedIndex)
         cboTanto_T.Width = 20
-        txtTANTO_T.Text = Format$(CInt(drwPUB("CD")), "############0")
+        txtTANTO_T.Text = Format$(CLng(drwPUB("CD")), "############0")
         lblTANTO_T_Nm.Text = CStr(drwPUB("NM"))
 
         '大小チェック

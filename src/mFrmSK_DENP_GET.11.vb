@@ -244,6 +244,7 @@ Partial Public Class mFrmSK_DENP_GET
                         If str_Lockdate <= Me.gintUri_LockDate Then
                             Me.gobjCommDB.FncGET_MSG(0, 51)
                             MsgBox(Me.lblDDate.Text & "は" & Me.gobjCommDB.mstrMsg_2, , "注意")
+                            mblnFromTo = False
                             Me.txtDDate_F.Focus()
                         End If
                     End If
@@ -253,6 +254,7 @@ Partial Public Class mFrmSK_DENP_GET
                         If str_Lockdate <= Me.gintSiire_LockDate Then
                             Me.gobjCommDB.FncGET_MSG(0, 52)
                             MsgBox(Me.lblDDate.Text & "は" & Me.gobjCommDB.mstrMsg_2, , "注意")
+                            mblnFromTo = False
                             Me.txtDDate_F.Focus()
                         End If
                     End If
@@ -350,9 +352,9 @@ Partial Public Class mFrmSK_DENP_GET
         If mblnFromTo = True Then
 
             '入力があった場合　転送
-            If CInt(txtHTNO_F.Text) <> 0 Then
-                ' Only a non-zero number is copied. A 0 leaves the To value as it is. An empty
-                ' text makes CInt throw.
+            If Val(txtHTNO_F.Text) <> 0 Then
+                ' Only a non-zero number is copied. A 0 or an empty text leaves the To value as it
+                ' is.
                 txtHTNO_T.Text = txtHTNO_F.Text
             End If
         End If

@@ -68,7 +68,7 @@ Partial Public Class mFrmSK_DENP_GET
 
         ' Single quotes are doubled so the code stays inside the SQL literal. The match is exact,
         ' with no wildcard.
-        mstrSQL_FromH = mstrSQL_FromH & " AND Y.HINBAN = '" & Replace(txtHinban.Text, "'", "''") & "'"
+        mstrSQL_FromH = mstrSQL_FromH & " AND Y.HINBAN = '" & Replace(str品番, "'", "''") & "'"
 
         ' Grouping makes each key appear once in Z, so a product on several rows of one slip line
         ' does not multiply the outer rows.
@@ -244,7 +244,7 @@ Partial Public Class mFrmSK_DENP_GET
                 mstrSQL_Where = mstrSQL_Where & "   AND A.TANTO BETWEEN " & CLng(txtTANTO_F.Text)
                 mstrSQL_Where = mstrSQL_Where & "       AND " & CLng(txtTANTO_T.Text)
             End If
-            If CInt(txtDENP_F.Text) = 0 And CInt(txtDENP_F.Text) >= 99999999 Then
+            If CInt(txtDENP_F.Text) = 0 And CInt(txtDENP_T.Text) >= 99999999 Then
 
             Else
                 mstrSQL_Where = mstrSQL_Where & "   AND A.DENP  BETWEEN " & CInt(txtDENP_F.Text)
@@ -309,14 +309,14 @@ Partial Public Class mFrmSK_DENP_GET
             mstrSQL_FromH = mstrSQL_FromH & "   AND Y.TANTO BETWEEN " & CLng(txtTANTO_F.Text)
             mstrSQL_FromH = mstrSQL_FromH & "       AND " & CLng(txtTANTO_T.Text)
         End If
-        If CInt(txtDENP_F.Text) = 0 And CInt(txtDENP_F.Text) >= 99999999 Then
+        If CInt(txtDENP_F.Text) = 0 And CInt(txtDENP_T.Text) >= 99999999 Then
 
         Else
             mstrSQL_FromH = mstrSQL_FromH & "   AND Y.DENP  BETWEEN " & CInt(txtDENP_F.Text)
             mstrSQL_FromH = mstrSQL_FromH & "       AND " & CInt(txtDENP_T.Text)
         End If
 
-        mstrSQL_FromH = mstrSQL_FromH & " AND Y.HINBAN = '" & Replace(txtHinban.Text, "'", "''") & "'"
+        mstrSQL_FromH = mstrSQL_FromH & " AND Y.HINBAN = '" & Replace(str品番, "'", "''") & "'"
 
         mstrSQL_FromH = mstrSQL_FromH & " GROUP BY Y.S_DATE , Y.TENPO , Y.DENP "
         mstrSQL_FromH = mstrSQL_FromH & " ) Z "

@@ -100,7 +100,7 @@ Partial Public Class mFrmSK_DENP_GET
         End If
 
         '伝票№
-        If CInt(txtDENP_F.Text) = 0 And CInt(txtDENP_F.Text) >= 99999999 Then
+        If CInt(txtDENP_F.Text) = 0 And CInt(txtDENP_T.Text) >= 99999999 Then
         Else
             mstrSQL_Where = mstrSQL_Where +
                              "   AND A.SEQ  BETWEEN " & CInt(txtDENP_F.Text)

@@ -122,7 +122,7 @@ Partial Public Class mFrmSK_DENP_GET
         End Select
 
         ' Quotes in the item text are doubled so the value stays one SQL string literal.
-        mstrSQL_FromH += " AND Y.HINBAN = '" & Replace(Me.txtHinban.Text, "'", "''") & "'"
+        mstrSQL_FromH += " AND Y.HINBAN = '" & Replace(str品番, "'", "''") & "'"
 
         ' Grouping leaves one Z row per slip key. Without it, a slip with several lines for the
         ' item would join once per line and show up repeatedly.

@@ -134,8 +134,8 @@ Partial Public Class mFrmSK_DENP_GET
     Private Function FncGet_Exec() As Boolean
 
         Const mstrFunctionName As String = "FncGet_Exec"
-        ' The result is False when nothing is shown because no rows matched or the user declined a
-        ' large result.
+        ' The result is False when nothing is shown because the query failed, no rows matched or the
+        ' user declined a large result.
         FncGet_Exec = False
         Dim intRet As Boolean = False
         Dim intCntInsert As Decimal = 0    'カウント
@@ -146,7 +146,7 @@ Partial Public Class mFrmSK_DENP_GET
 
         '抽出データ取得
         If FncSQL_DataTable_EXEC(mstrSQL) = False Then
-            Return True
+            Return False
         End If
 
         'SPREDクリアー

@@ -198,6 +198,7 @@ Partial Public Class mFrmSK_DENP_GET
 
                 subCBO_Display_1()
             Case 39
+                mrsDENP.LoadTemplate("INI\FrmSK_DENP_GET_通常.tbt")
                 'ADD　2007/08/08
                 Dim idx As Integer
                 For idx = 0 To 7
@@ -534,12 +535,11 @@ Partial Public Class mFrmSK_DENP_GET
                     '商品
                     .mblnInCond1_Flag = True
                     .mstrInCond1_Name = "ブランド:"
-                    ' For slip index 0 or 2 the brand range comes from the Cond1 text boxes. With
-                    ' Option Strict Off the text is converted implicitly, which throws if a box is
-                    ' empty or not numeric.
+                    ' For slip index 0 or 2 the brand range comes from the Cond1 text boxes. An
+                    ' empty box stands for its end of the range, as when the box is left.
                     If mint伝票No = 0 Or mint伝票No = 2 Then
-                        .mlngInCond1_From = txtCond1_F.Text
-                        .mlngInCond1_To = txtCond1_T.Text
+                        .mlngInCond1_From = Val(txtCond1_F.Text)
+                        .mlngInCond1_To = If(txtCond1_T.Text = "", 999999, txtCond1_T.Text)
                     Else
                         .mlngInCond1_From = 0
                         .mlngInCond1_To = 999999
@@ -588,6 +588,7 @@ Partial Public Class mFrmSK_DENP_GET
 
             End Select
         End With
+        objTen.Dispose()
         objTen = Nothing
     End Sub
 #End Region

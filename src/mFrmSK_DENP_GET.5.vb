@@ -40,9 +40,10 @@ Partial Public Class mFrmSK_DENP_GET
 
             '***** Xmlファイル 名称チェック *****
             strFileName = Dir(strXml_File)
-            ' Any failure while reading, deserializing or splitting is caught and ignored. For
-            ' example, a list in the file with fewer fields than the loops read ends up here. The
-            ' label arrays then keep whatever they held before, possibly only partly refilled.
+            ' Any failure while reading, deserializing or splitting is caught and ignored, and the
+            ' file is closed. For example, a list in the file with fewer fields than the loops read
+            ' ends up here. The label arrays then keep whatever they held before, possibly only
+            ' partly refilled.
             If Len(strFileName) > 1 Then
                 Try
                     objReader = New StreamReader(strXml_File, Shift_JIS)
@@ -50,6 +51,7 @@ Partial Public Class mFrmSK_DENP_GET
                     objReader.Close()
                     Call subXml_To_Array() ' XMLデータを配列へコピー
                 Catch ex As Exception
+                    If Not objReader Is Nothing Then objReader.Close()
                 End Try
             End If
 
@@ -260,6 +262,7 @@ Partial Public Class mFrmSK_DENP_GET
             End If
 
         End With
+        objCalendarForm.Dispose()
         objCalendarForm = Nothing
         Me.Refresh()
 

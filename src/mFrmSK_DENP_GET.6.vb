@@ -135,6 +135,7 @@ Partial Public Class mFrmSK_DENP_GET
 
             '変更ボタンが押された時は情報が書き換わっている可能性があるのでリロードする必要がある
             .ActivePosition = New GrapeCity.Win.ElTabelle.MPosition(intGyo, 6)
+            frmDetail.Dispose()
             frmDetail = Nothing
         End With
     End Sub
@@ -470,14 +471,14 @@ Partial Public Class mFrmSK_DENP_GET
                         gintIn区分 = 2
                 End Select
             Case 1
-                Select Case Me.cboKUBN_F.SelectedIndex
+                Select Case Me.cboKUBN_T.SelectedIndex
                     Case 0
                         gintIn区分 = 1
                     Case 1
                         gintIn区分 = 2
                 End Select
             Case 2
-                Select Case Me.cboKUBN_F.SelectedIndex
+                Select Case Me.cboKUBN_T.SelectedIndex
                     Case 0
                         gintIn区分 = 1
                     Case 1
@@ -493,7 +494,7 @@ Partial Public Class mFrmSK_DENP_GET
                 End Select
 
             Case 8 '設置(その他)
-                Select Case Me.cboKUBN_F.SelectedIndex
+                Select Case Me.cboKUBN_T.SelectedIndex
                     Case 0
                         gintIn区分 = 1
                     Case 1
@@ -681,7 +682,7 @@ Partial Public Class mFrmSK_DENP_GET
         If mblnFromTo Then
             'Fromに入力された場合toへコピー
             '空の場合は処理を行わない
-            If CLng(txtCond1_F.Text) <> 0 Then
+            If Val(txtCond1_F.Text) <> 0 Then
                 txtCond1_T.Text = txtCond1_F.Text
                 lblCond1_T_Nm.Text = lblCond1_F_Nm.Text
             End If

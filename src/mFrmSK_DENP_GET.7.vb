@@ -502,7 +502,7 @@ Partial Public Class mFrmSK_DENP_GET
             End If
 
             '伝票払出番号
-            If CInt(txtDENP_F.Text) = 0 And CInt(txtDENP_F.Text) >= 99999999 Then
+            If CInt(txtDENP_F.Text) = 0 And CInt(txtDENP_T.Text) >= 99999999 Then
             Else
                 mstrSQL_Where = mstrSQL_Where & "   AND A.DENP  BETWEEN " & CInt(txtDENP_F.Text)
                 mstrSQL_Where = mstrSQL_Where & "       AND " & CInt(txtDENP_T.Text)

@@ -70,7 +70,7 @@ Partial Public Class mFrmSK_DENP_GET
             mstrSQL_FromH = mstrSQL_FromH & "   AND Y.TANTO BETWEEN " & CLng(txtTANTO_F.Text)
             mstrSQL_FromH = mstrSQL_FromH & "       AND " & CLng(txtTANTO_T.Text)
         End If
-        If CInt(txtDENP_F.Text) = 0 And CInt(txtDENP_F.Text) >= 99999999 Then
+        If CInt(txtDENP_F.Text) = 0 And CInt(txtDENP_T.Text) >= 99999999 Then
             '処理なし
         Else
             mstrSQL_FromH = mstrSQL_FromH & "   AND Y.DENP  BETWEEN " & CInt(txtDENP_F.Text)
@@ -78,7 +78,7 @@ Partial Public Class mFrmSK_DENP_GET
         End If
         ' Quotes are doubled so the product number stays inside the SQL literal. This condition is
         ' always added.
-        mstrSQL_FromH = mstrSQL_FromH & " AND Y.HINBAN = '" & Replace(txtHinban.Text, "'", "''") & "'"
+        mstrSQL_FromH = mstrSQL_FromH & " AND Y.HINBAN = '" & Replace(str品番, "'", "''") & "'"
         mstrSQL_FromH = mstrSQL_FromH & " GROUP BY Y.S_DATE , Y.TENPO , Y.SEQ "
         mstrSQL_FromH = mstrSQL_FromH & " ) Z "
 
@@ -303,7 +303,7 @@ Partial Public Class mFrmSK_DENP_GET
         If mblnFromTo = True Then
             ' A From value of 0 leaves To unchanged. mblnFromTo is cleared either way, so the copy
             ' happens once per Enter or Tab.
-            If CInt(txtDENP_F.Text) <> 0 Then
+            If Val(txtDENP_F.Text) <> 0 Then
                 txtDENP_T.Text = txtDENP_F.Text
             End If
         End If
@@ -335,7 +335,7 @@ Partial Public Class mFrmSK_DENP_GET
             End If
         End If
         mblnChk_Cancel = False
-        If txtDENP_F.NnsErrValue = True Then
+        If txtDENP_T.NnsErrValue = True Then
             mblnChk_Cancel = True
         End If
     End Sub

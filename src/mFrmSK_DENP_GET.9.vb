@@ -175,7 +175,7 @@ Partial Public Class mFrmSK_DENP_GET
         End If
 
         ' Quotes are doubled so a quote in the product code cannot end the SQL literal.
-        mstrSQL_FromH &= " AND Y.HINBAN = '" & Replace(Me.txtHinban.Text, "'", "''") & "'"
+        mstrSQL_FromH &= " AND Y.HINBAN = '" & Replace(str品番, "'", "''") & "'"
 
         ' Grouping on the slip key gives one Z row per slip, even when the product appears on
         ' several lines. The join then returns each URTZT slip once.

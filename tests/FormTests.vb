@@ -90,12 +90,16 @@ Public Class FormTests
         Assert.That(mfrm.txtTenpo_F.Enabled, [Is].True)
         Assert.That(mfrm.CntFP.mcntFPintF_FUNC(11), [Is].True)
 
-        mfrm.cboDENP.SelectedIndex = 7
-        subEvents()
+        '売上の一覧 (名称の列が狭い) のあとでも、棚卸は通常の一覧になる
+        For Each intType As Integer In {1, 7}
+            mfrm.cboDENP.SelectedIndex = intType
+            subEvents()
+        Next
         Assert.That(mfrm.lblTITLE.Text, [Is].EqualTo("棚卸伝票検索"))
         Assert.That(mfrm.txtHTNO_F.Visible, [Is].True)
         Assert.That(mfrm.txtDDate_F.Visible, [Is].False)
         Assert.That(mfrm.mrsDENP.ColumnHeaders(2, 1).Caption, [Is].EqualTo("端末番号"))
+        Assert.That(mfrm.mrsDENP.Columns(3).Width, [Is].EqualTo(150))
     End Sub
 
     '呼出し元として (モード 1) 開く: 呼出し元の共通クラス・接続・マスタ表を渡す
@@ -253,6 +257,17 @@ Public Class FormTests
         FncDialogs(Sub() subKey(mfrm, Keys.Home), Sub(frmOpen) subKey(frmOpen, Keys.Enter))
         Assert.That(mfrm.txtHinban.Text, [Is].EqualTo("H1"))
         Assert.That(mfrm.txtTenpo_T.Text, [Is].EqualTo(strTenpo))
+
+        '仕入ではブランドの範囲を渡す: 空の欄は範囲の端
+        mfrm.cboDENP.SelectedIndex = 2
+        subEvents()
+        mfrm.txtCond1_F.Text = ""
+        mfrm.txtCond1_T.Text = ""
+        mfrm.txtHinban.Text = ""
+        mfrm.txtHinban.Focus()
+        subEvents()
+        FncDialogs(Sub() subKey(mfrm, Keys.Home), Sub(frmOpen) subKey(frmOpen, Keys.Enter))
+        Assert.That(mfrm.txtHinban.Text, [Is].EqualTo("H1"))
     End Sub
 
     <Test>
@@ -275,6 +290,24 @@ Public Class FormTests
         FncOn(mfrm.cboCond1_F, "OnSelectionChangeCommitted", EventArgs.Empty)
         Assert.That(mfrm.txtCond1_F.Text, [Is].EqualTo("1"))
         Assert.That(mfrm.lblCond1_F_Nm.Text, [Is].EqualTo("破損"))
+    End Sub
+
+    <Test>
+    Public Sub 十桁を超える得意先と担当者のコードも出す()
+        subExec("INSERT INTO KMF (KAISYA, CD, CCD, NM) VALUES (1, 101, 30000000000, '高橋')", _
+                "INSERT INTO TANMF (KAISYA, CD, NM) VALUES (1, 30000000000, '大野')", _
+                "INSERT INTO URTZT (KAISYA, S_DATE, TENPO, KUBN, DENP, KYAKU, TANTO, DATA1) VALUES (1, " & mintToday & ", 10, 30, 801, 30000000000, 7, 1000)")
+        subOpen(9)
+        FncSearch()
+        Assert.That(FncCell(0, "SUB"), [Is].EqualTo("30000000000"))
+        Assert.That(FncCell(0, "SUBNM"), [Is].EqualTo("高橋"))
+
+        For Each cboTanto As ComboBox In {mfrm.cboTanto_F, mfrm.cboTanto_T}
+            cboTanto.SelectedIndex = 2
+            FncOn(cboTanto, "OnSelectionChangeCommitted", EventArgs.Empty)
+        Next
+        Assert.That({mfrm.txtTANTO_F.Text, mfrm.txtTANTO_T.Text}, [Is].EqualTo({"30000000000", "30000000000"}))
+        Assert.That(mfrm.lblTANTO_T_Nm.Text, [Is].EqualTo("大野"))
     End Sub
 
     '入れて次へ移る
@@ -341,6 +374,17 @@ Public Class FormTests
         Assert.That(mfrm.lblTENPO_F_Nm.Text, [Is].EqualTo("本店"))
         Assert.That(mfrm.mrsDENP.MaxMRows, [Is].EqualTo(1))
         Assert.That(FncCell(0, "DENP"), [Is].EqualTo("200"))
+    End Sub
+
+    <Test>
+    Public Sub 呼出しで検索に失敗すると一覧でなく区分へ戻る()
+        subExec("ALTER TABLE SITZT RENAME TO SITZT_X")
+        Try
+            FncOpen1(37)
+        Finally
+            subExec("ALTER TABLE SITZT_X RENAME TO SITZT")
+        End Try
+        Assert.That(mfrm.ActiveControl.Name, [Is].EqualTo("cboKUBN_F"))
     End Sub
 
     <Test>
