@@ -337,6 +337,15 @@ Public Class FormTests
         mfrm.txtDDate_F.Text = "2026/03/04"
         FncDialogs(Sub() subKey(mfrm.txtDDate_F, Keys.Enter))
         Assert.That(mfrm.txtDDate_T.Text, [Is].EqualTo("2026/03/04"))
+
+        '棚卸の端末番号も同じ設定で写る。空の From は写さない
+        mfrm.cboDENP.SelectedIndex = 7
+        subEvents()
+        mfrm.txtHTNO_F.Focus()
+        subEvents()
+        mfrm.txtHTNO_F.Text = ""
+        FncDialogs(Sub() subKey(mfrm.txtHTNO_F, Keys.Enter))
+        Assert.That(mfrm.txtHTNO_T.Text, [Is].EqualTo("9999"))
     End Sub
 
     <Test>
