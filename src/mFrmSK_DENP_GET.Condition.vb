@@ -12,8 +12,6 @@ Imports clsSNAME
 Imports clsSYSTM
 Imports clsSYOHN
 Imports frmMASTER_GET
-Imports GrapeCity.Win.MultiRow
-Imports GrapeCity.Win.MultiRow.CalcEngine
 Imports System
 Imports System.Drawing
 

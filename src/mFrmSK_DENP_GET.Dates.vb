@@ -1,4 +1,3 @@
-Imports GrapeCity.Win.MultiRow
 Imports System.Data.OracleClient
 
 Partial Public Class mFrmSK_DENP_GET

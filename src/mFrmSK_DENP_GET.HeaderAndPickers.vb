@@ -2,7 +2,6 @@ Option Strict Off
 Option Explicit On
 
 Imports GrapeCity.Win.ElTabelle
-Imports GrapeCity.Win.ElTabelle.Designer
 
 Imports clsCommDB
 Imports clsTENPO

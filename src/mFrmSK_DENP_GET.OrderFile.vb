@@ -3,7 +3,6 @@ Option Explicit On
 
 Imports GrapeCity.Win.ElTabelle
 Imports GrapeCity.Win.ElTabelle.Editors
-Imports FrmSK_DENP_DISP.frmSK_DENP_DISP
 
 
 Partial Public Class mFrmSK_DENP_GET

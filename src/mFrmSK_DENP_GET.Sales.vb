@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports GrapeCity.Win.MultiRow
 Imports GrapeCity.Win.ElTabelle
 Imports System.Math
 
