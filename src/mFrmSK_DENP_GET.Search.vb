@@ -133,12 +133,9 @@ Partial Public Class mFrmSK_DENP_GET
     '*************************************************
     Private Function FncGet_Exec() As Boolean
 
-        Const mstrFunctionName As String = "FncGet_Exec"
         ' The result is False when nothing is shown because the query failed, no rows matched or the
         ' user declined a large result.
         FncGet_Exec = False
-        Dim intRet As Boolean = False
-        Dim intCntInsert As Decimal = 0    'カウント
 
         ' The form is repainted before the blocking query, so no half-drawn screen stays up while
         ' the query runs.
@@ -160,7 +157,6 @@ Partial Public Class mFrmSK_DENP_GET
         ' The slip type is locked once a search has run, so the listed rows always match the
         ' chosen type.
         cboDENP.Enabled = False
-        intCntInsert = mdtbData.Rows.Count
 
         '結果に対する処理
         Select Case mdtbData.Rows.Count
@@ -256,8 +252,6 @@ Sub_Exec:
     ''' argument passed in.
     ''' </summary>
     Private Function FncSQL_DataTable_EXEC(ByVal mstrSQL As String) As Boolean
-
-        Const mstrFUNCTION_NAME As String = "FncSQL_DataTable_EXEC"
 
         FncSQL_DataTable_EXEC = True
 
