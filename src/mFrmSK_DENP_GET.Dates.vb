@@ -21,7 +21,7 @@ Partial Public Class mFrmSK_DENP_GET
     Private Function FncHead_Disp_禁止日付() As Integer
         ' 禁止日付を求める
         Dim dateHead As Date
-        Dim str_dateHead_Int As Integer
+        Dim int_dateHead As Integer
 
         ''2014/05/21 ロック日付の規約変更
         ''----------------------------------------------------------
@@ -43,22 +43,22 @@ Partial Public Class mFrmSK_DENP_GET
                 ' fails IsDate and leads to a return of 0.
                 If IsDate(Format(.mudtSYSTM(0).mintURILOCK, "0000/00/00")) Then
                     dateHead = CDate(Format(.mudtSYSTM(0).mintURILOCK, "0000/00/00"))
-                    str_dateHead_Int = CInt(Format(dateHead.AddDays(1), "yyyyMMdd"))
+                    int_dateHead = CInt(Format(dateHead.AddDays(1), "yyyyMMdd"))
                 Else
-                    str_dateHead_Int = 0
+                    int_dateHead = 0
                 End If
             Else '仕入の場合㊤
                 Me.gintSiire_LockDate = .mudtSYSTM(0).mintSIRLOCK
                 If IsDate(Format(.mudtSYSTM(0).mintSIRLOCK, "0000/00/00")) Then
                     dateHead = CDate(Format(.mudtSYSTM(0).mintSIRLOCK, "0000/00/00"))
-                    str_dateHead_Int = CInt(Format(dateHead.AddDays(1), "yyyyMMdd"))
+                    int_dateHead = CInt(Format(dateHead.AddDays(1), "yyyyMMdd"))
                 Else
-                    str_dateHead_Int = 0
+                    int_dateHead = 0
                 End If
             End If
         End With
         ''----------------------------------------------------------
-        Return str_dateHead_Int
+        Return int_dateHead
 
     End Function
 
@@ -78,7 +78,7 @@ Partial Public Class mFrmSK_DENP_GET
     '   処理日付From
     '--------------------------------------------------------------------------------
     Private Sub txtSDate_F_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSDate_F.LostFocus
-        Dim str_Lockdate As Integer
+        Dim int_Lockdate As Integer
 
         ' The checks are skipped when the previous field left mblnChk_Cancel set, or when the To
         ' box is flagged in error.
@@ -92,11 +92,11 @@ Partial Public Class mFrmSK_DENP_GET
                     '--売上
                     If Me.gintUri_LockDate <> 0 Then
                         ' An empty or non-numeric text makes CInt throw InvalidCastException.
-                        str_Lockdate = CInt(Replace(txtSDate_F.Text, "/", ""))
+                        int_Lockdate = CInt(Replace(txtSDate_F.Text, "/", ""))
                         ' Dates are compared as yyyyMMdd integers, which order the same way as the
                         ' dates. A date equal to the lock date is also rejected, for example lock
                         ' 20140520 with input 2014/05/20.
-                        If str_Lockdate <= Me.gintUri_LockDate Then
+                        If int_Lockdate <= Me.gintUri_LockDate Then
                             Me.gobjCommDB.FncGET_MSG(0, 51)
                             MsgBox(Me.lblSDate.Text & "は" & Me.gobjCommDB.mstrMsg_2, , "注意")
                             ' This handler does not exit after the warning, so the flag is cleared
@@ -108,8 +108,8 @@ Partial Public Class mFrmSK_DENP_GET
                     End If
                 Else '仕入の場合㊤
                     If Me.gintSiire_LockDate <> 0 Then
-                        str_Lockdate = CInt(Replace(txtSDate_F.Text, "/", ""))
-                        If str_Lockdate <= Me.gintSiire_LockDate Then
+                        int_Lockdate = CInt(Replace(txtSDate_F.Text, "/", ""))
+                        If int_Lockdate <= Me.gintSiire_LockDate Then
                             Me.gobjCommDB.FncGET_MSG(0, 52)
                             MsgBox(Me.lblSDate.Text & "は" & Me.gobjCommDB.mstrMsg_2, , "注意")
                             mblnFromTo = False
@@ -146,7 +146,7 @@ Partial Public Class mFrmSK_DENP_GET
 
     End Sub
     Private Sub txtSDate_T_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSDate_T.LostFocus
-        Dim str_Lockdate As Integer
+        Dim int_Lockdate As Integer
 
         If mblnChk_Cancel = True Or txtSDate_T.NnsErrValue = True Then
         Else
@@ -157,8 +157,8 @@ Partial Public Class mFrmSK_DENP_GET
                 If Me.gintInDenpNo = 35 Then
                     '--売上
                     If Me.gintUri_LockDate <> 0 Then
-                        str_Lockdate = CInt(Replace(txtSDate_T.Text, "/", ""))
-                        If str_Lockdate <= Me.gintUri_LockDate Then
+                        int_Lockdate = CInt(Replace(txtSDate_T.Text, "/", ""))
+                        If int_Lockdate <= Me.gintUri_LockDate Then
                             Me.gobjCommDB.FncGET_MSG(0, 51)
                             MsgBox(Me.lblSDate.Text & "は" & Me.gobjCommDB.mstrMsg_2, , "注意")
                             mblnFromTo = False
@@ -170,8 +170,8 @@ Partial Public Class mFrmSK_DENP_GET
                     End If
                 Else '仕入の場合㊤
                     If Me.gintSiire_LockDate <> 0 Then
-                        str_Lockdate = CInt(Replace(txtSDate_T.Text, "/", ""))
-                        If str_Lockdate <= Me.gintSiire_LockDate Then
+                        int_Lockdate = CInt(Replace(txtSDate_T.Text, "/", ""))
+                        If int_Lockdate <= Me.gintSiire_LockDate Then
                             Me.gobjCommDB.FncGET_MSG(0, 52)
                             MsgBox(Me.lblSDate.Text & "は" & Me.gobjCommDB.mstrMsg_2, , "注意")
                             mblnFromTo = False
@@ -228,7 +228,7 @@ Partial Public Class mFrmSK_DENP_GET
     ''' Same lock and copy rules as the 処理日付 pair, using the lblDDate label text in the message.
     ''' </summary>
     Private Sub txtDDate_F_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDDate_F.LostFocus
-        Dim str_Lockdate As Integer
+        Dim int_Lockdate As Integer
 
         If mblnChk_Cancel = True Or txtDDate_T.NnsErrValue = True Then
         Else
@@ -239,8 +239,8 @@ Partial Public Class mFrmSK_DENP_GET
                 If Me.gintInDenpNo = 35 Then
                     '--売上
                     If Me.gintUri_LockDate <> 0 Then
-                        str_Lockdate = CInt(Replace(txtDDate_F.Text, "/", ""))
-                        If str_Lockdate <= Me.gintUri_LockDate Then
+                        int_Lockdate = CInt(Replace(txtDDate_F.Text, "/", ""))
+                        If int_Lockdate <= Me.gintUri_LockDate Then
                             Me.gobjCommDB.FncGET_MSG(0, 51)
                             MsgBox(Me.lblDDate.Text & "は" & Me.gobjCommDB.mstrMsg_2, , "注意")
                             mblnFromTo = False
@@ -249,8 +249,8 @@ Partial Public Class mFrmSK_DENP_GET
                     End If
                 Else '仕入の場合㊤
                     If Me.gintSiire_LockDate <> 0 Then
-                        str_Lockdate = CInt(Replace(txtDDate_F.Text, "/", ""))
-                        If str_Lockdate <= Me.gintSiire_LockDate Then
+                        int_Lockdate = CInt(Replace(txtDDate_F.Text, "/", ""))
+                        If int_Lockdate <= Me.gintSiire_LockDate Then
                             Me.gobjCommDB.FncGET_MSG(0, 52)
                             MsgBox(Me.lblDDate.Text & "は" & Me.gobjCommDB.mstrMsg_2, , "注意")
                             mblnFromTo = False
@@ -278,7 +278,7 @@ Partial Public Class mFrmSK_DENP_GET
 
     End Sub
     Private Sub txtdDate_T_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDDate_T.LostFocus
-        Dim str_Lockdate As Integer
+        Dim int_Lockdate As Integer
 
         If mblnChk_Cancel = True Or txtDDate_T.NnsErrValue = True Then
         Else
@@ -289,8 +289,8 @@ Partial Public Class mFrmSK_DENP_GET
                 If Me.gintInDenpNo = 35 Then
                     '--売上
                     If Me.gintUri_LockDate <> 0 Then
-                        str_Lockdate = CInt(Replace(txtDDate_T.Text, "/", ""))
-                        If str_Lockdate <= Me.gintUri_LockDate Then
+                        int_Lockdate = CInt(Replace(txtDDate_T.Text, "/", ""))
+                        If int_Lockdate <= Me.gintUri_LockDate Then
                             Me.gobjCommDB.FncGET_MSG(0, 51)
                             MsgBox(Me.lblDDate.Text & "は" & Me.gobjCommDB.mstrMsg_2, , "注意")
                             Me.txtDDate_T.Focus()
@@ -299,8 +299,8 @@ Partial Public Class mFrmSK_DENP_GET
                     End If
                 Else '仕入の場合㊤
                     If Me.gintSiire_LockDate <> 0 Then
-                        str_Lockdate = CInt(Replace(txtDDate_T.Text, "/", ""))
-                        If str_Lockdate <= Me.gintSiire_LockDate Then
+                        int_Lockdate = CInt(Replace(txtDDate_T.Text, "/", ""))
+                        If int_Lockdate <= Me.gintSiire_LockDate Then
                             Me.gobjCommDB.FncGET_MSG(0, 52)
                             MsgBox(Me.lblDDate.Text & "は" & Me.gobjCommDB.mstrMsg_2, , "注意")
                             Me.txtDDate_T.Focus()

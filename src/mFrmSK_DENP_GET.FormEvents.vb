@@ -2,7 +2,7 @@ Partial Public Class mFrmSK_DENP_GET
     Inherits System.Windows.Forms.Form
 
     '----- ver 003 ----- 
-    Private Sub mFrmDEBP_GET_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub mFrmDENP_GET_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
 
         ' Settings the user may have changed are written back before psb共通終了 runs.
         gobjCommDB.Xml初期設定.Xml担当者 = Format(glngIni担当者, "00000")

@@ -141,7 +141,7 @@ Partial Public Class mFrmSK_DENP_GET
     '発注ファイル用
     Private Sub sub発注ファイル_Data_32()
         Dim rowData As DataRow                                  '-- 行データ
-        Dim lngRow As Integer                                   '-- 対象行
+        Dim intRow As Integer                                   '-- 対象行
         Dim MaxRow As Integer
         Dim btnEditor_Sentaku As New ButtonEditor               'ボタンエディタ
         Dim btnEditor_Set As New ButtonEditor                   'ボタンエディタ
@@ -165,42 +165,42 @@ Partial Public Class mFrmSK_DENP_GET
         CntFP.mcntFPintPbar(0) = MaxRow                        '最大件数
         CntFP.mcntFPintPbar(1) = 0                             'UPDATE件数
 
-        For lngRow = 0 To MaxRow
+        For intRow = 0 To MaxRow
 
-            CntFP.mcntFPintPbar(1) = lngRow
+            CntFP.mcntFPintPbar(1) = intRow
             CntFP.cntsubFP_Disp(6)                               'プログレスバー表示
 
-            rowData = mdtbData.Rows(lngRow)                     '-- データ設定
+            rowData = mdtbData.Rows(intRow)                     '-- データ設定
 
             ' Option Strict Off lets the Object value convert to Integer implicitly.
-            mrsDENP(lngRow, "KUBNNM").Value = Fnc32KUBN_To_Name(rowData("HAHOU"))     '区分
+            mrsDENP(intRow, "KUBNNM").Value = Fnc32KUBN_To_Name(rowData("HAHOU"))     '区分
             ' "/" is copied literally, so 12345678 shows as 1234/56/78 and a null date (NVL 0)
             ' shows as 0000/00/00.
-            mrsDENP(lngRow, "SDATE").Value = Format(CInt(rowData("SDATE")), "0000/00/00")   '作成日
+            mrsDENP(intRow, "SDATE").Value = Format(CInt(rowData("SDATE")), "0000/00/00")   '作成日
             ' Grid keys do not match the data they hold. TENPO shows the JAN, TENPONM the product
             ' name, KOSU the store name and KEI the order quantity.
-            mrsDENP(lngRow, "TENPO").Value = Format(CLng(rowData("JAN")), "####0")    '発注店（ＪＡＮ）
+            mrsDENP(intRow, "TENPO").Value = Format(CLng(rowData("JAN")), "####0")    '発注店（ＪＡＮ）
             ' gobjSyohn is one shared object, so all three keys must be set before fncSyohn_Check.
             ' The name read next belongs to this row only.
             gobjSyohn.mintKaisya = gintIni会社
             gobjSyohn.mintTenpo = CInt(rowData("TENPO"))
             gobjSyohn.mlngCd = CLng(rowData("JAN"))
             gobjSyohn.fncSyohn_Check()
-            mrsDENP(lngRow, "TENPONM").Value = gobjSyohn.mstrSyohn_Name '商品名
-            mrsDENP(lngRow, "SUB").Value = Format(CInt(rowData("SIIRE")), "#####0")   '仕入先
-            mrsDENP(lngRow, "SUBNM").Value = FncSIIRE_Get(CInt(rowData("SIIRE")))     '仕入先
-            mrsDENP(lngRow, "KOSU").Value = fncTENPO_Get(CInt(rowData("TENPO")))
+            mrsDENP(intRow, "TENPONM").Value = gobjSyohn.mstrSyohn_Name '商品名
+            mrsDENP(intRow, "SUB").Value = Format(CInt(rowData("SIIRE")), "#####0")   '仕入先
+            mrsDENP(intRow, "SUBNM").Value = FncSIIRE_Get(CInt(rowData("SIIRE")))     '仕入先
+            mrsDENP(intRow, "KOSU").Value = fncTENPO_Get(CInt(rowData("TENPO")))
             ' Adds thousands separators, e.g. 1234567 shows as 1,234,567 and 0 shows as 0.
-            mrsDENP(lngRow, "KEI").Value = Format(CInt(rowData("KOSU")), "####,##0")  '発注個数
-            mrsDENP(lngRow, "TANTONM").Value = FncTANTO_Get(CLng(rowData("TANTO")))    '担当者
-            mrsDENP(lngRow, "DENP").Value = Format(CInt(rowData("SEQ")), "#######0")  '伝票№
-            mrsDENP(lngRow, "DDATE").Value = Format(CInt(rowData("NDATE")), "0000/00/00") '納品日
-            mrsDENP(lngRow, "BIKO").Value = CStr(rowData("MEMO"))                '備考
+            mrsDENP(intRow, "KEI").Value = Format(CInt(rowData("KOSU")), "####,##0")  '発注個数
+            mrsDENP(intRow, "TANTONM").Value = FncTANTO_Get(CLng(rowData("TANTO")))    '担当者
+            mrsDENP(intRow, "DENP").Value = Format(CInt(rowData("SEQ")), "#######0")  '伝票№
+            mrsDENP(intRow, "DDATE").Value = Format(CInt(rowData("NDATE")), "0000/00/00") '納品日
+            mrsDENP(intRow, "BIKO").Value = CStr(rowData("MEMO"))                '備考
 
             ' Only mode 1 shows a select button. The same editor instance serves every row.
             If gintInMode = 1 Then      '-- 呼出し検索からの直接呼出しは、状態セット
                 'ボタンにセット
-                mrsDENP(lngRow, "btnSELECT").Editor = btnEditor_Sentaku
+                mrsDENP(intRow, "btnSELECT").Editor = btnEditor_Sentaku
             End If
         Next
 

@@ -277,7 +277,7 @@ Partial Public Class mFrmSK_DENP_GET
     ' 機能：*_LostFocus
     '       Ins
     '===================================================
-    Private Sub txtDENP_F1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDENP_F.LostFocus
+    Private Sub txtDENP_F_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDENP_F.LostFocus
         Dim i As Integer
 
         ' After a cancel or an input error the text is left as typed. Otherwise it is normalized,

@@ -247,15 +247,11 @@ Sub_Exec:
 
     End Function
 
-    ''' <summary>
-    ''' The parameter hides the field of the same name, so the query text used here is always the
-    ''' argument passed in.
-    ''' </summary>
-    Private Function FncSQL_DataTable_EXEC(ByVal mstrSQL As String) As Boolean
+    Private Function FncSQL_DataTable_EXEC(ByVal strSQL As String) As Boolean
 
         FncSQL_DataTable_EXEC = True
 
-        Dim mdtrData As OracleClient.OracleDataReader = Nothing
+        Dim dtrData As OracleClient.OracleDataReader = Nothing
 
         ' The table is cleared before loading, so a failed query leaves it empty rather than
         ' holding the previous search's rows.
@@ -263,24 +259,24 @@ Sub_Exec:
 
         Try
             With mcmdMate
-                .CommandText = mstrSQL
+                .CommandText = strSQL
                 .Connection = mcnnMate
             End With
 
-            mdtrData = mcmdMate.ExecuteReader
-            mdtbData.Load(mdtrData, LoadOption.OverwriteChanges)
+            dtrData = mcmdMate.ExecuteReader
+            mdtbData.Load(dtrData, LoadOption.OverwriteChanges)
         Catch ex As Exception
             ' Errors are logged with the SQL text and reported only through the False result. No
             ' message is shown here.
-            gobjCommDB.psbログ出力ERR(mstrPGMID, mstrSQL, Nothing)
+            gobjCommDB.psbログ出力ERR(mstrPGMID, strSQL, Nothing)
             FncSQL_DataTable_EXEC = False
         Finally
             ' The reader stays Nothing when ExecuteReader throws, so it is closed only if it was
             ' opened, on success and on failure alike.
-            If mdtrData Is Nothing Then
+            If dtrData Is Nothing Then
 
             Else
-                mdtrData.Close()
+                dtrData.Close()
             End If
         End Try
     End Function

@@ -30,7 +30,7 @@ Partial Public Class mFrmSK_DENP_GET
     Private Sub subLOCAL_XML_Get()
 
         Dim strFileName As String        'ファイル名
-        Dim objReader As StreamReader    '読込用
+        Dim objReader As StreamReader = Nothing    '読込用
         Dim objWriter As StreamWriter    '書込用
 
         strXml_File = gstrAPL_PATH & "\" & "INI\SK_DENP_GET_伝票検索.XML"

@@ -21,14 +21,14 @@ Partial Public Class mFrmSK_DENP_GET
 
     Private Sub sub売掛入金伝票_Data_40()
         Dim iRow As Integer
-        Dim mdrRow As DataRow
+        Dim drRow As DataRow
 
         Dim setei_btn As New ButtonEditor
         Dim disp_btn As New ButtonEditor
         setei_btn.Text = "選択"
         disp_btn.Text = "表示"
 
-        Dim L As Integer
+        Dim intMaxRow As Integer
 
 
         ' The grid is hidden while it fills and shown again only after adding is switched off and
@@ -41,36 +41,36 @@ Partial Public Class mFrmSK_DENP_GET
         mrsDENP.AllowUserToAddMRows = True
 
 
-        ' With an empty table L is -1, so the loop body never runs and the grid is left with no
-        ' rows. With 3 rows, L is 2 and the progress position runs 0, 1, 2.
-        L = mdtbData.Rows.Count - 1
-        CntFP.mcntFPintPbar(0) = L
+        ' With an empty table intMaxRow is -1, so the loop body never runs and the grid is left
+        ' with no rows. With 3 rows, intMaxRow is 2 and the progress position runs 0, 1, 2.
+        intMaxRow = mdtbData.Rows.Count - 1
+        CntFP.mcntFPintPbar(0) = intMaxRow
         CntFP.mcntFPintPbar(1) = 0
 
-        For iRow = 0 To L
+        For iRow = 0 To intMaxRow
             CntFP.mcntFPintPbar(1) = iRow
             Call CntFP.cntsubFP_Disp(6)
 
-            mdrRow = mdtbData.Rows(iRow)
+            drRow = mdtbData.Rows(iRow)
 
             mrsDENP(iRow, "KUBNNM").Value = "売掛入金"
             ' The mask cuts an 8-digit yyyymmdd integer into yyyy/mm/dd, so SDATE must hold
             ' exactly that form. A DBNull in this or any other column converted with CInt or CLng
             ' below throws and stops the fill partway.
-            mrsDENP(iRow, "SDATE").Value = Format(CInt(mdrRow("SDATE")), "0000/00/00")
-            mrsDENP(iRow, "TENPO").Value = Format(CInt(mdrRow("TENPO")), "####0")
-            mrsDENP(iRow, "TENPONM").Value = fncTENPO_Get(CInt(mdrRow("TENPO")))
+            mrsDENP(iRow, "SDATE").Value = Format(CInt(drRow("SDATE")), "0000/00/00")
+            mrsDENP(iRow, "TENPO").Value = Format(CInt(drRow("TENPO")), "####0")
+            mrsDENP(iRow, "TENPONM").Value = fncTENPO_Get(CInt(drRow("TENPO")))
             mrsDENP(iRow, "KOSU").Value = ""
-            mrsDENP(iRow, "TANTONM").Value = FncTANTO_Get(CLng(mdrRow("TANTO")))
-            mrsDENP(iRow, "DENP").Value = Format(CInt(mdrRow("DENP")), "#######0")
+            mrsDENP(iRow, "TANTONM").Value = FncTANTO_Get(CLng(drRow("TANTO")))
+            mrsDENP(iRow, "DENP").Value = Format(CInt(drRow("DENP")), "#######0")
             mrsDENP(iRow, "DDATE").Value = ""
-            mrsDENP(iRow, "SUB").Value = Format(CLng(mdrRow("KMF")), "############0")
+            mrsDENP(iRow, "SUB").Value = Format(CLng(drRow("KMF")), "############0")
 
-            mrsDENP(iRow, "SUBNM").Value = FncKMF_Get(CLng(mdrRow("KMF")))
+            mrsDENP(iRow, "SUBNM").Value = FncKMF_Get(CLng(drRow("KMF")))
             ' Amount shown with thousands separators, so 1234567 becomes "1,234,567". CInt throws
             ' for values beyond the Int32 range.
-            mrsDENP(iRow, "KEI").Value = Format(CInt(mdrRow("TDATA1")), "###,###,##0")
-            mrsDENP(iRow, "BIKO").Value = CStr(mdrRow("MEMO"))
+            mrsDENP(iRow, "KEI").Value = Format(CInt(drRow("TDATA1")), "###,###,##0")
+            mrsDENP(iRow, "BIKO").Value = CStr(drRow("MEMO"))
 
             mrsDENP(iRow, "btnMEISAI").Editor = disp_btn
             ' The show button is put on every row, but the select button only when gintInMode is

@@ -461,11 +461,11 @@ Partial Public Class mFrmSK_DENP_GET
     ''' Rows.Find needs a primary key on gdtbBUMON. The name is cut to 20 characters, and an unknown
     ''' code returns "".
     ''' </summary>
-    Private Function FncBUMON_Get(ByVal intBUMON As Long) As String
+    Private Function FncBUMON_Get(ByVal lngBUMON As Long) As String
         Dim drwBUMON As DataRow                    'DataRow(KMOKUデータ受取)
         FncBUMON_Get = ""
         Dim strKEY(0) As Object                            'データＳＥＴKEY値設定
-        strKEY(0) = intBUMON
+        strKEY(0) = lngBUMON
         drwBUMON = gdtbBUMON.Rows.Find(strKEY(0))  'データＳＥＴ内容検索
         If drwBUMON Is Nothing Then
             FncBUMON_Get = ""

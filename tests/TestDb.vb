@@ -34,12 +34,12 @@ Public MustInherit Class DbTest
     Protected mobjCommDB As clsCommDB.mclsCommDB
 
     <NUnit.Framework.SetUp>
-    Public Sub subOpen()
+    Public Sub subDBOpen()
         mobjCommDB = FncCommDB()
     End Sub
 
     <NUnit.Framework.TearDown>
-    Public Sub subClose()
+    Public Sub subDBClose()
         mobjCommDB.mcnnMate.Close()
     End Sub
 

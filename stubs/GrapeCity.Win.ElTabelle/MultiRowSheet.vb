@@ -14,7 +14,7 @@ Public Class MultiRowSheet
     Public Property ActiveBorder As BorderLine
     Public Property AlternateMRowColor As Boolean
     Public Property MRowColorPattern As Color() = {Color.White}
-    Public Property ProcessTabKey As Boolean
+    Public Shadows Property ProcessTabKey As Boolean
     Public Property SelectionType As SelectionType
     Public Property VScrollUnit As VScrollUnit
     Public Property AllowUserToAddMRows As Boolean
