@@ -345,33 +345,33 @@ Partial Public Class mFrmSK_DENP_GET
 
         Select Case e
 
-            Case 1             'F1
+            Case C_終了        'F1
                 gblnOutFlag = False
                 ' The grid is emptied before closing, and gblnOutFlag False tells the caller
                 ' nothing was selected.
                 mrsDENP.MaxMRows = 0
                 Me.Close()
-            Case 3             'F3
+            Case C_中止        'F3
                 Call subProc_Cancel()
                 ' After a cancel the grid is empty, so Select is turned off and all keys are
                 ' redrawn from Fkey.
                 Fkey(C_選択) = False
                 Call subFkey_Function()
-            Case 5             'F5
+            Case C_印刷        'F5
                 MsgBox("プレヴュー印字")
-            Case 6             'F6
+            Case C_即印刷      'F6
                 MsgBox("即印字")
-            Case 7             'F7
+            Case C_ＰＤＦ      'F7
                 MsgBox("ＰＤＦ")
-            Case 8             'F8
-            Case 11            'F11
+            Case C_ＣＳＶ      'F8
+            Case C_検索        'F11
                 Call gobjCommDB.FncGET_MSG(37, 0)
                 CntFP.mcntFPstrMsg = gobjCommDB.mstrMsg_1
                 Call CntFP.cntsubFP_Disp(5)
                 Call subSQL_Make()
                 Call FncGet_Exec()
                 e = 0
-            Case 12            'F12
+            Case C_選択        'F12
                 Call subF12_Key_Syori()
         End Select
         e = 0

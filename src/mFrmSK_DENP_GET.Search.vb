@@ -291,7 +291,7 @@ Sub_Exec:
         If e = False Then
             NnsTextBox.NnsTextBox.NnsExitCheckSh = True
             mblnChk_Cancel = False
-        ElseIf 1 = intI Or 3 = intI Then
+        ElseIf C_終了 = intI Or C_中止 = intI Then
             NnsTextBox.NnsTextBox.NnsExitCheckSh = False  '終了時のチェックを行わない
             mblnChk_Cancel = True  '中断フラグON
         End If
