@@ -99,18 +99,16 @@ Partial Public Class mFrmSK_DENP_GET
 
             End Select
 
-            Dim objCommDB As clsCommDB.mclsCommDB = gobjCommDB
             ' Checked after the default is filled in. The values are compared as numbers, not
             ' text, so 10 is above 9. When from is greater than to, the message is shown and focus
             ' stays on the "to" box.
             If CLng(txtCond1_F.Text) > CLng(txtCond1_T.Text) Then
                 'C1"は不正な範囲指定です。"
-                objCommDB.FncGET_MSG(0, 16)
-                CntFP.mcntFPstrMsg = lblCond1.Text & "の" & objCommDB.mstrMsg_2
+                gobjCommDB.FncGET_MSG(0, 16)
+                CntFP.mcntFPstrMsg = lblCond1.Text & "の" & gobjCommDB.mstrMsg_2
                 CntFP.cntsubFP_Disp(5)
                 txtCond1_T.Focus()
             End If
-            objCommDB = Nothing
         End If
 
         ' The cancel flag suppresses only one check and is cleared here. It is set again only when

@@ -25,9 +25,7 @@ Partial Public Class mFrmSK_DENP_GET
 
         ''2014/05/21 ロック日付の規約変更
         ''----------------------------------------------------------
-        Dim objSystm As clsSYSTM.mclsSYSTM = Me.gobjSystm
-
-        With objSystm
+        With Me.gobjSystm
             ' The record is cleared before the key is set, so no fields from an earlier lookup
             ' remain in the search.
             .subシステム_Clear_All()

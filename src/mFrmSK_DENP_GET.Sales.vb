@@ -383,27 +383,20 @@ Partial Public Class mFrmSK_DENP_GET
     ''' </summary>
     Private Sub sub顧客CCD_TO_CD(ByRef lngFrom As Long, ByRef lngTo As Long)
 
-        Dim objKmfKMF As clsKMF.mclsKMF
-
         lngFrom = CLng(Me.txtCond1_F.Text)
         lngTo = CLng(Me.txtCond1_T.Text)
-        ' This is the shared gobjKmf, not a copy. Setting mintKaisya here also changes the shared
-        ' object.
-        objKmfKMF = gobjKmf
-        objKmfKMF.mintKaisya = gintIni会社
+        gobjKmf.mintKaisya = gintIni会社
         If lngFrom <> 0 Then
             ' Cleared before each lookup so mudtKMF(0) holds only the record just fetched.
-            objKmfKMF.sub顧客_Clear_All()
-            objKmfKMF.fncGetByCCD(lngFrom)
-            lngFrom = objKmfKMF.mudtKMF(0).mlngCD
+            gobjKmf.sub顧客_Clear_All()
+            gobjKmf.fncGetByCCD(lngFrom)
+            lngFrom = gobjKmf.mudtKMF(0).mlngCD
         End If
         If lngTo < 9999999999999L Then
-            objKmfKMF.sub顧客_Clear_All()
-            objKmfKMF.fncGetByCCD(lngTo)
-            lngTo = objKmfKMF.mudtKMF(0).mlngCD
+            gobjKmf.sub顧客_Clear_All()
+            gobjKmf.fncGetByCCD(lngTo)
+            lngTo = gobjKmf.mudtKMF(0).mlngCD
         End If
-        ' Only the local reference is released. gobjKmf stays set.
-        objKmfKMF = Nothing
 
     End Sub
 

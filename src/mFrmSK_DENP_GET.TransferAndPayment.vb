@@ -497,35 +497,31 @@ Partial Public Class mFrmSK_DENP_GET
 
     ''' <summary>
     ''' Writes mintKaisya and mlngCd onto the shared gobjKmf, and those values stay set after
-    ''' return. Setting objKMF to Nothing only drops the local reference. Mode 541 looks the code up
-    ''' with fncKmf_Check_MAXCCD.
+    ''' return. Mode 541 looks the code up with fncKmf_Check_MAXCCD.
     ''' </summary>
     Private Function FncKMF_Get(ByVal lngKMF As Long) As String
         Dim blnKMFRtn As Boolean                'KMF取得戻り値
-        Dim objKMF As clsKMF.mclsKMF            'KMF用ｸﾗｽ
 
         Dim strKMFName As String = ""           'KMF名称
 
         FncKMF_Get = ""
 
-        objKMF = gobjKmf                                   '項目マスタより名称取得
-        objKMF.mintKaisya = gintIni会社
-        objKMF.mlngCd = lngKMF
+        gobjKmf.mintKaisya = gintIni会社                    '項目マスタより名称取得
+        gobjKmf.mlngCd = lngKMF
 
         If gintInMode_Sub = 541 Then
-            blnKMFRtn = objKMF.fncKmf_Check_MAXCCD()               'データ取得
+            blnKMFRtn = gobjKmf.fncKmf_Check_MAXCCD()              'データ取得
         Else
-            blnKMFRtn = objKMF.fncKmf_Check2()
+            blnKMFRtn = gobjKmf.fncKmf_Check2()
         End If
 
         If blnKMFRtn = True Then                    'データ有？
             '   YES
-            strKMFName = Mid(objKMF.mstrKmf_Name, 1, 20)
+            strKMFName = Mid(gobjKmf.mstrKmf_Name, 1, 20)
         Else
             '   NO                                  'データ無の時の処理
             strKMFName = " "
         End If
-        objKMF = Nothing                                   '破棄
         Return strKMFName                           'KMFコードより名称取得
 
     End Function
